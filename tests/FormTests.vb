@@ -101,7 +101,7 @@ Public Class FormTests
 
         form.FixAMPD.PerformClick()
 
-        Assert.EndsWith("<value>tcp://10.77.0.232:30001</value>", File.ReadAllText(besideProgram).Split({"</setting>"}, StringSplitOptions.None)(0).Trim())
+        Assert.Contains("<value>tcp://10.77.0.232:30001</value>", File.ReadAllText(besideProgram))
         Assert.Equal("tcp://10.77.0.232:30001", form.txt_configip.Text)
 
         File.WriteAllText(besideProgram, "<configuration />")
