@@ -15,16 +15,12 @@ Namespace Global.System.ServiceProcess
 
         Public Sub New(name As String)
             Me.name = name
-            SyncLock statuses
-                If Not statuses.ContainsKey(name) Then statuses(name) = ServiceControllerStatus.Running
-            End SyncLock
+            If Not statuses.ContainsKey(name) Then statuses(name) = ServiceControllerStatus.Running
         End Sub
 
         Public ReadOnly Property Status As ServiceControllerStatus
             Get
-                SyncLock statuses
-                    Return statuses(name)
-                End SyncLock
+                Return statuses(name)
             End Get
         End Property
 
@@ -43,9 +39,7 @@ Namespace Global.System.ServiceProcess
         End Sub
 
         Private Sub SetStatus(status As ServiceControllerStatus, done As String)
-            SyncLock statuses
-                statuses(name) = status
-            End SyncLock
+            statuses(name) = status
             Console.WriteLine("Service " & name & " " & done)
         End Sub
     End Class

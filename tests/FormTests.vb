@@ -31,8 +31,12 @@ Public Class FormTests
         Return form
     End Function
 
+    Private Shared Function OpenMessageBoxes() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+    End Function
+
     Private Sub DismissMessageBoxes(sender As Object, e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+        For Each box In OpenMessageBoxes()
             messages.Add(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
             box.Close()
         Next
@@ -59,9 +63,8 @@ Public Class FormTests
     Public Sub StartOpensTheWindowWithTheConfigPathAndTheFirstAddressWithItsServer()
         ' The program's own start; its windows are closed once no message box is open.
         AddHandler dismisser.Tick, Sub()
-                                       Dim windows = Application.OpenForms.Cast(Of Form)().ToList()
-                                       If windows.Any(Function(f) f.GetType().Name = "MessageBoxForm") Then Return
-                                       For Each window In windows
+                                       If OpenMessageBoxes().Any() Then Return
+                                       For Each window In Application.OpenForms.Cast(Of Form)().ToList()
                                            If TypeOf window Is frm_AMDPMain Then form = window
                                            window.Close()
                                        Next
