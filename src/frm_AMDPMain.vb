@@ -22,8 +22,8 @@ Public Class frm_AMDPMain
         Dim IPs = Dns.GetHostEntry(hostname).AddressList
         For Each ip In IPs
             ' Only IPv4 addresses are listed, so the split in getPrinteServerIP always finds four
-            ' parts.
-            If ip.AddressFamily = AddressFamily.InterNetwork Then ltb_IP.Items.Add(ip.ToString())
+            ' parts. An address already listed is not added again.
+            If ip.AddressFamily = AddressFamily.InterNetwork AndAlso Not ltb_IP.Items.Contains(ip.ToString()) Then ltb_IP.Items.Add(ip.ToString())
         Next
         ' On first load SelectedIndex is -1, so this selects the first address. Each later call
         ' moves the selection one item on and wraps to 0 after the last. Every change fires

@@ -91,7 +91,7 @@ Public Class FormTests
 
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {EventArgs.Empty})
 
-        Assert.Equal(2, form.ltb_IP.SelectedIndex)
+        Assert.Equal(0, form.ltb_IP.SelectedIndex)
         Assert.Equal("10.77.0.232", form.txt_printerserverip.Text)
         Assert.Equal("Offline", form.lbl_printerstatus.Text)
     End Sub
