@@ -118,17 +118,19 @@ Public Class frm_AMDPMain
     End Sub
 
     Private Sub btn_service_click(sender As Object, e As EventArgs) Handles btn_service.Click
-        Dim controller As New ServiceController("Spooler")
-        ' Start is called only when the service is stopped or stopping. Otherwise the service must
-        ' reach Stopped first, because Start on a running service throws. WaitForStatus has no
-        ' timeout and blocks the form.
-        If controller.Status.Equals(ServiceControllerStatus.Stopped) Or controller.Status.Equals(ServiceControllerStatus.StopPending) Then
-            controller.Start()
-        Else
-            controller.Stop()
-            controller.WaitForStatus(ServiceControllerStatus.Stopped)
-            controller.Start()
-        End If
+        Using controller As New ServiceController("Spooler")
+            ' A stopped or stopping service is started once it has reached Stopped; a running one is
+            ' stopped first. Start on a service that is not Stopped throws. WaitForStatus has no
+            ' timeout and blocks the form.
+            If controller.Status.Equals(ServiceControllerStatus.Stopped) Or controller.Status.Equals(ServiceControllerStatus.StopPending) Then
+                controller.WaitForStatus(ServiceControllerStatus.Stopped)
+                controller.Start()
+            Else
+                controller.Stop()
+                controller.WaitForStatus(ServiceControllerStatus.Stopped)
+                controller.Start()
+            End If
+        End Using
     End Sub
 
     Private Function CheckConfigFileExist()

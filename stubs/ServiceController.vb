@@ -10,6 +10,8 @@ Namespace Global.System.ServiceProcess
     End Enum
 
     Public Class ServiceController
+        Inherits ComponentModel.Component
+
         Private Shared ReadOnly statuses As New Collections.Generic.Dictionary(Of String, ServiceControllerStatus)
         Private ReadOnly name As String
 
