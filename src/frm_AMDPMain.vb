@@ -85,7 +85,7 @@ Public Class frm_AMDPMain
         doc.Save(Application.StartupPath + "\AMDP Print Client.exe.xml")
         btn_getAMDP_Click(sender, e)
     End Sub
-    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles btn_updateip.Click
+    Private Sub btn_updateip_Click(sender As Object, e As EventArgs) Handles btn_updateip.Click
         Dim doc As New XmlDocument
         doc.Load(amdpconfigfile)
 
@@ -105,7 +105,7 @@ Public Class frm_AMDPMain
         txt_regvalue.Text = hostname
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btn_updateprinter.Click
+    Private Sub btn_updateprinter_Click(sender As Object, e As EventArgs) Handles btn_updateprinter.Click
         Dim RegKey As Microsoft.Win32.RegistryKey
         ' Writing under HKEY_LOCAL_MACHINE needs administrator rights. The FXPrintPort key must
         ' already exist.
