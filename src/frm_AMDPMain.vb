@@ -21,7 +21,7 @@ Public Class frm_AMDPMain
         Dim hostname = Dns.GetHostName()
         Dim IPs = Dns.GetHostEntry(hostname).AddressList
         For Each ip In IPs
-            ' Only IPv4 addresses are listed, so the split in getPrinteServerIP always finds four
+            ' Only IPv4 addresses are listed, so the split in getPrinterServerIP always finds four
             ' parts. An address already listed is not added again.
             If ip.AddressFamily = AddressFamily.InterNetwork AndAlso Not ltb_IP.Items.Contains(ip.ToString()) Then ltb_IP.Items.Add(ip.ToString())
         Next
@@ -46,11 +46,11 @@ Public Class frm_AMDPMain
 
         ' The server address is built from txt_IP, so txt_IP must be set first. The ping below
         ' reads the box filled here.
-        txt_printerserverip.Text = getPrinteServerIP()
+        txt_printerserverip.Text = getPrinterServerIP()
         getPrinterServerStatus()
     End Sub
 
-    Private Function getPrinteServerIP() As String
+    Private Function getPrinterServerIP() As String
         Dim ipstr As String = txt_IP.Text
         Dim ipArr() As String
         ipArr = ipstr.Split(".")
