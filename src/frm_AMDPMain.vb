@@ -41,7 +41,6 @@ Public Class frm_AMDPMain
 
     Private Sub ltb_IP_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ltb_IP.SelectedIndexChanged
 
-        txt_IP.Text = ltb_IP.SelectedIndex.ToString()
         txt_IP.Text = ltb_IP.SelectedItem.ToString()
 
         ' The server address is built from txt_IP, so txt_IP must be set first. The ping below
